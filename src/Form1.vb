@@ -112,7 +112,7 @@ Public Class Form1
         objStream.WriteLine(Opacity)
 
         'Adding Background color and Fore color
-        Static myBColor As Color = Form.BackColor
+        Static myBColor As Color = Me.BackColor
         Static myFColor As Color = chkMute.ForeColor
 
         ZalbeNor.Module1.myBColor = myBColor
@@ -267,7 +267,7 @@ ErrHandler:
             ctxStayonTop.Checked = True
             SetWindowPos(Me.Handle.ToInt32, HWND_TOPMOST, 0, 0, 0, 0, (SWP_NOMOVE Or SWP_NOSIZE))
         End If
-        Static myBColor As Color = Form.BackColor
+        Static myBColor As Color = Me.BackColor
         Static myFColor As Color = chkMute.ForeColor
 
         ZalbeNor.Module1.myBColor = myBColor
