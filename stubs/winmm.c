@@ -4,6 +4,7 @@
  * get and rewritten on each set; a missing file reads as level 0, not muted. */
 #include <stdio.h>
 #include <stdint.h>
+#include <string.h>
 
 #define VOLUME_CONTROL 1
 #define MUTE_CONTROL 2
@@ -41,6 +42,9 @@ int mixerGetLineInfoA(void *mixer, MIXERLINE *line, unsigned flags) {
 int mixerGetLineControlsA(void *mixer, MIXERLINECONTROLS *controls, unsigned flags) {
     MIXERCONTROL *control = controls->pamxctrl;
     int mute = controls->dwControlType == MIXERCONTROL_CONTROLTYPE_MUTE;
+    memset(control, 0, sizeof *control);
+    strcpy(control->szShortName, mute ? "Mute" : "Volume");
+    strcpy(control->szName, control->szShortName);
     control->cbStruct = sizeof *control;
     control->dwControlID = mute ? MUTE_CONTROL : VOLUME_CONTROL;
     control->dwControlType = controls->dwControlType;
