@@ -112,8 +112,8 @@ Public Class Form1
         objStream.WriteLine(Opacity)
 
         'Adding Background color and Fore color
-        Static myBColor As Color = Me.BackColor
-        Static myFColor As Color = chkMute.ForeColor
+        Dim myBColor As Color = Me.BackColor
+        Dim myFColor As Color = chkMute.ForeColor
 
         ZalbeNor.Module1.myBColor = myBColor
         ZalbeNor.Module1.myFColor = myFColor
@@ -604,7 +604,7 @@ PopupError:
         If ColorDialog1.ShowDialog = Windows.Forms.DialogResult.OK Then
             Me.BackColor = ColorDialog1.Color  '' Sets this.backcolor to color
             TrackBar1.BackColor = ColorDialog1.Color
-            Static myUBColor As Color = BackColor
+            Dim myUBColor As Color = BackColor
             Module1.myUBColor = myUBColor
         End If
 
@@ -616,7 +616,7 @@ PopupError:
         If ColorDialog1.ShowDialog = Windows.Forms.DialogResult.OK Then
             TrackBar1.ForeColor = ColorDialog1.Color
             chkMute.ForeColor = ColorDialog1.Color
-            Static myUFColor As Color = chkMute.ForeColor
+            Dim myUFColor As Color = chkMute.ForeColor
             Module1.myUFColor = myUFColor
         End If
 

@@ -167,6 +167,7 @@ Public Class Form1Tests
     <Fact>
     Public Sub ContextExitHidesAndTrayExitClosesWritingBackTheLevelAndSettings()
         SetMixer(42000, 0)
+        File.Delete(SettingsFile)
         Using form As Form1 = StartForm()
             form.Show()
             form.ctxExit.PerformClick()
@@ -174,10 +175,13 @@ Public Class Form1Tests
             Assert.False(form.IsDisposed)
             SetMixer(0, 1)
             form.Left = 123
+            ' A colour picked after the first start wrote the Settings is kept too.
+            form.BackColor = Color.Navy
             form.niMain.ContextMenu.MenuItems(2).PerformClick()
             Assert.True(form.IsDisposed)
             Assert.Equal(42000, Mixer()(0))
             Assert.Equal("123", File.ReadAllLines(SettingsFile)(0))
+            Assert.Equal(Color.Navy.ToArgb().ToString(), File.ReadAllLines(SettingsFile)(3))
         End Using
     End Sub
 
