@@ -481,6 +481,7 @@ ErrHandler:
         Else
             AudioMixerHelper.SetVolume(myCurrentVol)
         End If
+        RetainLastLocation()
         End
 
     End Sub
