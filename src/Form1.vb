@@ -531,6 +531,7 @@ PopupError:
         Else
             ctxMuteonExit.Checked = True
         End If
+        chkMuteonExit.Checked = ctxMuteonExit.Checked
     End Sub
     Private Sub ctxStayonTop_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ctxStayonTop.Click
         If ctxStayonTop.Checked Then
