@@ -225,8 +225,8 @@ ErrHandler:
         Width = 88
         Dim RWidth As Integer
         Dim RHeight As Integer
-        RWidth = GetSystemMetrics(0)
-        RHeight = GetSystemMetrics(1)
+        RWidth = GetSystemMetrics(SM_CXSCREEN)
+        RHeight = GetSystemMetrics(SM_CYSCREEN)
         Dim workingArea As Rectangle = System.Windows.Forms.SystemInformation.WorkingArea
         Dim intX As Integer = workingArea.Left + workingArea.Width - Width
         Dim intY As Integer = workingArea.Top + workingArea.Height - Height
