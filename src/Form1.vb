@@ -112,11 +112,8 @@ Public Class Form1
         objStream.WriteLine(Opacity)
 
         'Adding Background color and Fore color
-        Dim myBColor As Color = Me.BackColor
-        Dim myFColor As Color = chkMute.ForeColor
-
-        ZalbeNor.Module1.myBColor = myBColor
-        ZalbeNor.Module1.myFColor = myFColor
+        ZalbeNor.Module1.myBColor = Me.BackColor
+        ZalbeNor.Module1.myFColor = chkMute.ForeColor
 
         ' ToArgb writes one signed integer with alpha included, which Color.FromArgb reads back
         ' unchanged.
@@ -267,11 +264,8 @@ ErrHandler:
             ctxStayonTop.Checked = True
             SetWindowPos(Me.Handle.ToInt32, HWND_TOPMOST, 0, 0, 0, 0, (SWP_NOMOVE Or SWP_NOSIZE))
         End If
-        Static myBColor As Color = Me.BackColor
-        Static myFColor As Color = chkMute.ForeColor
-
-        ZalbeNor.Module1.myBColor = myBColor
-        ZalbeNor.Module1.myFColor = myFColor
+        ZalbeNor.Module1.myBColor = Me.BackColor
+        ZalbeNor.Module1.myFColor = chkMute.ForeColor
 
         ' The slider is 18 taller than Panel1 and starts 10 above it, so its travel lines up with
         ' the panel. A 115-high panel at top 5 gives a 133-high slider at top -5. Form1_Resize
@@ -606,8 +600,7 @@ PopupError:
         If ColorDialog1.ShowDialog = Windows.Forms.DialogResult.OK Then
             Me.BackColor = ColorDialog1.Color  '' Sets this.backcolor to color
             TrackBar1.BackColor = ColorDialog1.Color
-            Dim myUBColor As Color = BackColor
-            Module1.myUBColor = myUBColor
+            Module1.myUBColor = BackColor
         End If
 
     End Sub
@@ -618,8 +611,7 @@ PopupError:
         If ColorDialog1.ShowDialog = Windows.Forms.DialogResult.OK Then
             TrackBar1.ForeColor = ColorDialog1.Color
             chkMute.ForeColor = ColorDialog1.Color
-            Dim myUFColor As Color = chkMute.ForeColor
-            Module1.myUFColor = myUFColor
+            Module1.myUFColor = chkMute.ForeColor
         End If
 
     End Sub
