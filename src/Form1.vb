@@ -164,15 +164,15 @@ ErrHandler:
             Do While objStream.Peek() <> -1
                 strRead = objStream.ReadLine
                 Select Case iCounter
-                    Case "1" : Left = strRead
-                    Case "2" : Top = strRead
-                    Case "3" : Opacity = strRead
-                    Case "4"
+                    Case 1 : Left = strRead
+                    Case 2 : Top = strRead
+                    Case 3 : Opacity = strRead
+                    Case 4
                         myBColor = System.Drawing.Color.FromArgb(strRead)
                         ZalbeNor.Module1.myBColor = myBColor
                         BackColor = myBColor
                         TrackBar1.BackColor = myBColor
-                    Case "5"
+                    Case 5
                         myFColor = System.Drawing.Color.FromArgb(strRead)
                         ZalbeNor.Module1.myFColor = myFColor
                         ForeColor = myFColor
