@@ -556,11 +556,11 @@ PopupError:
 #End Region
 
 #Region "Misc Options"
-    Private Sub PictureBox1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PictureBoxX.Click
+    Private Sub PictureBoxX_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PictureBoxX.Click
 
     End Sub
 
-    Private Sub PictureBox1_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles PictureBoxX.MouseMove
+    Private Sub PictureBoxX_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles PictureBoxX.MouseMove
 
     End Sub
     Private Sub CreateMyToolTip()
@@ -676,7 +676,7 @@ PopupError:
 
     End Sub
 
-    Private Sub PictureBox1_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PictureBox1.Click
+    Private Sub PictureBox1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PictureBox1.Click
 
     End Sub
 
